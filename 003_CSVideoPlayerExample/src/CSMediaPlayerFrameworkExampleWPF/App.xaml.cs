@@ -1,0 +1,11 @@
+using System.Windows;
+
+namespace CSMediaPlayerFrameworkExampleWPF
+{
+    /// <summary>
+    /// An empty Application subclass with no startup window defined here.
+    /// </summary>
+    public class App : Application
+    {
+    }
+}
