@@ -5,7 +5,7 @@ namespace CSMediaPlayerFrameworkExampleWPF
     /// <summary>
     /// An empty Application subclass with no startup window defined here.
     /// </summary>
-    public class App : Application
+    public partial class App : Application
     {
     }
 }
