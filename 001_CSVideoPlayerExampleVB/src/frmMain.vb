@@ -22,14 +22,22 @@ Public Class frmMain
     End Sub
 
 
+    Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+
+        _SliderTimer.Dispose()
+
+    End Sub
+
     Private Sub cmdOpen_Click(sender As Object, e As EventArgs) Handles cmdOpen.Click
 
-        Dim fd As New OpenFileDialog
+        Using fd As New OpenFileDialog
 
-        If fd.ShowDialog = DialogResult.OK Then
-            _mediafile = fd.FileName
-            videoPlayer.Open(New Uri(_mediafile))
-        End If
+            If fd.ShowDialog = DialogResult.OK Then
+                _mediafile = fd.FileName
+                videoPlayer.Open(New Uri(_mediafile))
+            End If
+
+        End Using
 
     End Sub
 

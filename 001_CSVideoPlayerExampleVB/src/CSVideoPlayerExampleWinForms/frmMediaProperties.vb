@@ -43,6 +43,9 @@ Public Partial Class frmMediaProperties
 
          Me.propertyGrid1.SelectedObject = mediaInfo
          Me.propertyGrid1.ExpandAllGridItems()
+      Catch ex As Exception
+         ' Nothing awaits this Sub, so a failure to read the details is shown here.
+         MessageBox.Show(ex.Message, Me.Text)
       Finally
          ' Runs on success or failure, so the player is always released.
          If videoPlayer IsNot Nothing Then
