@@ -22,8 +22,8 @@ Public Partial Class frmMediaProperties
 
       Try
 
-         Dim regKey As String = ""
-         videoPlayer.Init("UserName", "RegKey", regKey)
+         Dim ffmpegLibsPath As String = ""
+         videoPlayer.Init("UserName", "RegKey", ffmpegLibsPath)
 
          'get info on the passed in video file
          Dim mediaInfo As New MediaProperties

@@ -19,10 +19,10 @@ namespace CSVideoPlayerExample
         {
             InitializeComponent();
 
-            System.Windows.Forms.PropertyGrid f = new System.Windows.Forms.PropertyGrid();
-            f.Dock = System.Windows.Forms.DockStyle.Fill;
+            System.Windows.Forms.PropertyGrid propertyGrid = new System.Windows.Forms.PropertyGrid();
+            propertyGrid.Dock = System.Windows.Forms.DockStyle.Fill;
 
-            this.wfHost.Child = f;
+            this.wfHost.Child = propertyGrid;
 
             // A separate player instance that is only used to read the file's details and is never
             // shown.
@@ -49,10 +49,10 @@ namespace CSVideoPlayerExample
                 Debug.WriteLine(mediaProperties.Format.Tags.FirstOrDefault(tag => tag.Key == "title").Value);
             }
 
-            f.SelectedObject = mediaProperties;
+            propertyGrid.SelectedObject = mediaProperties;
             // Expands every nested node so all stream and format details are visible without
             // clicking.
-            f.ExpandAllGridItems();
+            propertyGrid.ExpandAllGridItems();
         }
     }
 }
