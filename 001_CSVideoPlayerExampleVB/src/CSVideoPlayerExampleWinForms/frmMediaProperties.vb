@@ -26,8 +26,7 @@ Public Partial Class frmMediaProperties
          videoPlayer.Init("UserName", "RegKey", ffmpegLibsPath)
 
          'get info on the passed in video file
-         Dim mediaInfo As New MediaProperties
-         mediaInfo = Await videoPlayer.GetDeatils(file)
+         Dim mediaInfo As MediaProperties = Await videoPlayer.GetDeatils(file)
 
          'writes out the duration of each stream
          For Each mediaStream As Stream In mediaInfo.Streams.Stream

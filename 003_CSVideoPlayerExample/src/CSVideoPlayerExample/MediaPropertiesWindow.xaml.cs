@@ -32,9 +32,7 @@ namespace CSVideoPlayerExample
             videoPlayer.UserKey = "YOUR_USER_KEY";
             videoPlayer.Init(@"..\..\..\libs\ffmpeg\x64\bin");
 
-            CSMediaProperties.MediaProperties mediaProperties = new MediaProperties();
-
-            mediaProperties = videoPlayer.GetDeatils(file);
+            CSMediaProperties.MediaProperties mediaProperties = videoPlayer.GetDeatils(file);
             foreach (var stream in mediaProperties.Streams.Stream)
             {
                 Debug.WriteLine("stream.Duration index " + stream.Index);
